@@ -5,10 +5,12 @@ Imports Xunit
 Public Class JobTests
     Private Shared ReadOnly Sablona As String = File.ReadAllText(Path.Combine(Beh.Koren, "stubs/RevizeQ/RevizeQ_D.nul"))
 
-    Private Shared Function Data(Slozka As String, Optional Obsah As String = "stará data") As String
+    ' Puts old data at Slozka\_RevizeQ_START.req and returns its path.
+    Private Shared Function Data(Slozka As String) As String
         Directory.CreateDirectory(Slozka)
-        File.WriteAllText(Path.Combine(Slozka, "_RevizeQ_START.req"), Obsah)
-        Return Path.Combine(Slozka, "_RevizeQ_START.req")
+        Dim Cesta = Path.Combine(Slozka, "_RevizeQ_START.req")
+        File.WriteAllText(Cesta, "stará data")
+        Return Cesta
     End Function
 
     ' Checks that the report application was started on the path stored in OtevritSoubor.
