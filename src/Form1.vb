@@ -55,7 +55,8 @@ Public Class Form1
                     MsgBox("Data na tomto místě už existují.", MsgBoxStyle.Critical, "Chyba")
                     End
                 End If
-                MkDir(fbDLG.SelectedPath & "\" & podslozka)
+                ' A subfolder that already exists without data is used as it is.
+                If FileEx(fbDLG.SelectedPath & "\" & podslozka) = 0 Then MkDir(fbDLG.SelectedPath & "\" & podslozka)
                 FileCopy(Programy & "\RevizeQ\RevizeQ_D.nul", fbDLG.SelectedPath & "\" & podslozka & "\_RevizeQ_START.req")
                 SaveSetting("RevizeQ", "Edit", "OtevritSoubor", fbDLG.SelectedPath & "\" & podslozka & "\_RevizeQ_START.req")
             End If

@@ -102,6 +102,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Job5_ExistingSubfolderWithoutDataIsUsed()
+        Using b As New Beh
+            Directory.CreateDirectory(Path.Combine(b.Home, "Revize"))
+            b.Start()
+            b.VyberHome()
+            b.Podslozka("Revize")
+            Otevreno(b, b.Home & "\Revize\_RevizeQ_START.req")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Job6_ExistingDataIsNotOverwritten()
         Using b As New Beh
             Dim Cesta = Data(b.Home)
