@@ -7,8 +7,7 @@ Module Module1
     ''' </summary>
     Function FileEx(Soubor As String) As Integer
         On Error GoTo konec
-        Dim Atributy As Integer = 0
-        Atributy = GetAttr(Soubor)
+        GetAttr(Soubor)
         Return 1
 konec:
         Return 0
