@@ -20,7 +20,6 @@ Public Class Form1
             ' early.
             SaveSetting("RevizeQ", "Edit", "OtevritSoubor", "")
             Dim pozadavek As String
-            pozadavek = ""
             pozadavek = Command()
             ' Drops the first and last characters, e.g. "C:\a b\_RevizeQ_START.req" in quotes
             ' becomes the bare path.
