@@ -28,19 +28,19 @@ konec:
 
     Function Pripona(Soubor As String) As String
         On Error GoTo konec
-        Dim objObj As Object
-        objObj = CreateObject("Scripting.FileSystemObject")
-        Return objObj.GetExtensionName(Soubor)
+        Dim FSO As Object
+        FSO = CreateObject("Scripting.FileSystemObject")
+        Return FSO.GetExtensionName(Soubor)
 konec:
         Return ""
     End Function
 
     Function nadrazenaSlozka(Soubor As String) As String
         On Error GoTo konec
-        Dim objObj As Object
-        objObj = CreateObject("Scripting.FileSystemObject")
+        Dim FSO As Object
+        FSO = CreateObject("Scripting.FileSystemObject")
         ' Drops the last character first, so "C:\a\b\" gives "C:\a".
-        Return objObj.GetParentFolderName(Left(Soubor, Len(Soubor) - 1))
+        Return FSO.GetParentFolderName(Left(Soubor, Len(Soubor) - 1))
 konec:
         Return ""
     End Function
